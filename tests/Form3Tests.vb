@@ -53,11 +53,16 @@ Public Class Form3Tests
         Return dialogs
     End Function
 
+    ' Raises a control's event through its protected On... method, as the control itself does.
+    Private Shared Sub Raise(ByVal control As Control, ByVal type As Type, ByVal method As String, ByVal e As EventArgs)
+        type.GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(control, {e})
+    End Sub
+
     ' Enters a root into a slot of the grid, as typing it there does.
     Private Function EnterRoot(ByVal slot As String, ByVal folder As String) As List(Of Form)
         Dim item As GridItem = form.PropertyGrid1.SelectedGridItem.Parent.GridItems(slot)
         item.PropertyDescriptor.SetValue(form.PropertyGrid1.SelectedObject, folder)
-        Return Answering(Sub() GetType(PropertyGrid).GetMethod("OnPropertyValueChanged", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form.PropertyGrid1, {New PropertyValueChangedEventArgs(item, Nothing)}))
+        Return Answering(Sub() Raise(form.PropertyGrid1, GetType(PropertyGrid), "OnPropertyValueChanged", New PropertyValueChangedEventArgs(item, Nothing)))
     End Function
 
     ' The processes started from a program, found by their command line (a stand-in runs under mono), ended here.
@@ -133,14 +138,14 @@ Public Class Form3Tests
         Dim install As String = MakeInstall("AX-3.8")
         File.WriteAllText(Record, "Niagara" & vbTab & install & "\bin\niagarad.exe" & vbTab & "Running" & vbLf)
         form.Show()
-        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form.Button1, {EventArgs.Empty})
+        Raise(form.Button1, GetType(Button), "OnClick", EventArgs.Empty)
         Assert.Equal(1, EndStarted(install & "\bin\wb_w.exe"))
     End Sub
 
     <Fact>
     Public Sub HelpButtonOpensTheAboutBox()
         form.Show()
-        Dim dialogs = Answering(Sub() GetType(Form).GetMethod("OnHelpButtonClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {New ComponentModel.CancelEventArgs()}))
+        Dim dialogs = Answering(Sub() Raise(form, GetType(Form), "OnHelpButtonClicked", New ComponentModel.CancelEventArgs()))
         Assert.Equal("AX Switcher", CType(Assert.Single(dialogs), AX_Switcher.AboutBox1).LabelTitle.Text)
     End Sub
 End Class
