@@ -116,18 +116,23 @@ Public Class Form3
         ' literal; a name like a'b is sent as a\'b.
         Dim query As New WqlObjectQuery(String.Format("SELECT * FROM Win32_Service WHERE Name = '{0}'", Replace(Replace(serviceName, "\", "\\"), "'", "\'")))
 
-        Dim searcher As New ManagementObjectSearcher(query)
+        Using searcher As New ManagementObjectSearcher(query)
 
-        Dim queryCollection As ManagementObjectCollection = searcher.Get()
+            Using queryCollection As ManagementObjectCollection = searcher.Get()
 
-        ' When no service has this name, the loop body never runs and both labels keep their
-        ' previous text.
-        For Each m As ManagementObject In queryCollection
+                ' When no service has this name, the loop body never runs and both labels keep their
+                ' previous text.
+                For Each m As ManagementObject In queryCollection
+                    Using m
 
-            Lblversion.Text = m.GetPropertyValue("PathName").ToString
-            LblStat.Text = m.GetPropertyValue("State").ToString
+                        Lblversion.Text = m.GetPropertyValue("PathName").ToString
+                        LblStat.Text = m.GetPropertyValue("State").ToString
 
-        Next
+                    End Using
+                Next
+
+            End Using
+        End Using
 
     End Sub
     ' Get the path to the image niagaraD is installed from
@@ -136,14 +141,19 @@ Public Class Form3
         Try
             Dim queryCollection As ManagementObjectCollection
             Dim query As New WqlObjectQuery(String.Format("SELECT * FROM Win32_Service WHERE Name = '{0}'", Replace(Replace(serviceName, "\", "\\"), "'", "\'")))
-            Dim searcher As New ManagementObjectSearcher(query)
-            queryCollection = searcher.Get()
-            ' Only the first matching service is read; with no match or a query error, img is
-            ' returned as Nothing.
-            For Each m As ManagementObject In queryCollection
-                img = m.GetPropertyValue("PathName").ToString
-                Exit For
-            Next
+            Using searcher As New ManagementObjectSearcher(query)
+                queryCollection = searcher.Get()
+                Using queryCollection
+                    ' Only the first matching service is read; with no match or a query error, img is
+                    ' returned as Nothing.
+                    For Each m As ManagementObject In queryCollection
+                        Using m
+                            img = m.GetPropertyValue("PathName").ToString
+                        End Using
+                        Exit For
+                    Next
+                End Using
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -238,8 +248,8 @@ Public Class Form3
         Dim PathAXExist As Boolean = False
         PathAXExist = CheckAXExist(e.ChangedItem.Value)
         PathExist = CheckForDuplicate(e.ChangedItem.Value, PropertyName)
-        ' A rejected value is cleared from its slot and settings are saved; an accepted value is
-        ' searched and its installs added.
+        ' A rejected value is cleared from its slot and settings are saved; either way the combo is
+        ' then filled anew from the saved roots, so a replaced or re-entered root leaves no stale entries.
         If PathAXExist = False Or PathExist = True Then
             Select Case PropertyName
                 Case "AXPath1"
@@ -264,9 +274,12 @@ Public Class Form3
             If PathExist = True Then
                 MsgBox("Path already exist in the list! ", MsgBoxStyle.Critical)
             End If
-        Else
-            DirSearch(e.ChangedItem.Value)
         End If
+        ComboBox1.Items.Clear()
+        NiagaraFolders.Clear()
+        For Each sprv As System.Configuration.SettingsPropertyValue In My.Settings.PropertyValues
+            If sprv.PropertyValue <> Nothing Then DirSearch(sprv.PropertyValue.ToString)
+        Next
 
     End Sub
     ' Check the directory that the user has put in the property grid

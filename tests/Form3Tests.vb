@@ -96,6 +96,11 @@ Public Class Form3Tests
         Assert.Single(EnterRoot("AXPath4", root))
         Assert.Equal("", AX_Switcher.My.Settings.CommonFolderPath4 & "")
         Assert.Equal({install}, form.ComboBox1.Items.Cast(Of String))
+        ' Re-entered, then replaced: the combo holds the slot's present root alone.
+        Assert.Empty(EnterRoot("AXPath2", root))
+        Dim other As String = MakeInstall(Path.Combine("other", "AX-3.8"))
+        Assert.Empty(EnterRoot("AXPath2", Path.GetDirectoryName(other)))
+        Assert.Equal({other}, form.ComboBox1.Items.Cast(Of String))
     End Sub
 
     <Fact>

@@ -16,6 +16,7 @@ Namespace System.Management
     End Class
 
     Public Class ManagementObjectSearcher
+        Inherits ComponentModel.Component
         Private ReadOnly query As WqlObjectQuery
 
         Public Sub New(ByVal query As WqlObjectQuery)
@@ -41,13 +42,19 @@ Namespace System.Management
 
     Public Class ManagementObjectCollection
         Inherits ObjectModel.ReadOnlyCollection(Of ManagementObject)
+        Implements IDisposable
 
         Friend Sub New(ByVal services As IList(Of ManagementObject))
             MyBase.New(services)
         End Sub
+
+        ' The record is read whole by the searcher, so there is nothing held to release.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementObject
+        Inherits ComponentModel.Component
         Private ReadOnly fields() As String
 
         Friend Sub New(ByVal fields() As String)
