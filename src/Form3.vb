@@ -139,11 +139,9 @@ Public Class Form3
     Function GetNiagaraServiceImagePath(ByVal serviceName As String) As String
         Dim img As String
         Try
-            Dim queryCollection As ManagementObjectCollection
             Dim query As New WqlObjectQuery(String.Format("SELECT * FROM Win32_Service WHERE Name = '{0}'", Replace(Replace(serviceName, "\", "\\"), "'", "\'")))
             Using searcher As New ManagementObjectSearcher(query)
-                queryCollection = searcher.Get()
-                Using queryCollection
+                Using queryCollection As ManagementObjectCollection = searcher.Get()
                     ' Only the first matching service is read; with no match or a query error, img is
                     ' returned as Nothing.
                     For Each m As ManagementObject In queryCollection
