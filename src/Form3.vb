@@ -51,16 +51,16 @@ Public Class Form3
     End Sub
 
     Private Sub ButSwitch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSwitch.Click
-        Dim AXPlatPath, AXwbPath, PlatFullName As String
-        Dim UnInstDaemon As String = Nothing
-        UnInstDaemon = Nothing
+        Dim AXwb_wPath, AXwbPath, PlatFullName As String
+        Dim AXFolder As String = Nothing
+        AXFolder = Nothing
         PlatFullName = Nothing
-        AXPlatPath = Nothing
+        AXwb_wPath = Nothing
         AXwbPath = Nothing
         RichTextBox1.Clear()
         Dim result As String
-        Dim plat_wbproc, platproc As Process()
-        Dim procAX4, procwb As Process
+        Dim wb_wproc, wbproc As Process()
+        Dim procwb_w, procwb As Process
         Try
             ' Check the selected value and if it is nothing then return
             If ComboBox1.SelectedItem = Nothing Then
@@ -68,23 +68,23 @@ Public Class Form3
                 Exit Sub
 
             Else
-                UnInstDaemon = ComboBox1.SelectedItem
-                PlatFullName = String.Format("{0}\bin\plat.exe", UnInstDaemon)
-                AXPlatPath = String.Format("{0}\bin\wb_w.exe", UnInstDaemon)
-                AXwbPath = String.Format("{0}\bin\wb.exe", UnInstDaemon)
+                AXFolder = ComboBox1.SelectedItem
+                PlatFullName = String.Format("{0}\bin\plat.exe", AXFolder)
+                AXwb_wPath = String.Format("{0}\bin\wb_w.exe", AXFolder)
+                AXwbPath = String.Format("{0}\bin\wb.exe", AXFolder)
                 result = RunCMD(PlatFullName, "installdaemon")
                 ' If we get a message back then display
                 If InStr(result, "service successfully installed") > 0 Then
                     DisplayText("the Platform Daemon installed and started successfully! Starting corresponding AX version...")
                     GetPathOfService("Niagara")
                     ' Set array of AX Exe
-                    plat_wbproc = Process.GetProcessesByName(("wb_w"))
-                    platproc = Process.GetProcessesByName(("wb"))
+                    wb_wproc = Process.GetProcessesByName(("wb_w"))
+                    wbproc = Process.GetProcessesByName(("wb"))
                     ' Close any AX
-                    For Each procAX4 In plat_wbproc
-                        procAX4.CloseMainWindow()
+                    For Each procwb_w In wb_wproc
+                        procwb_w.CloseMainWindow()
                     Next
-                    For Each procwb In platproc
+                    For Each procwb In wbproc
                         procwb.CloseMainWindow()
                     Next
                     ' start frontend with console or not
@@ -92,7 +92,7 @@ Public Class Form3
                         Process.Start(AXwbPath)
                         DisplayText("AX Started!")
                     Else
-                        Process.Start(AXPlatPath)
+                        Process.Start(AXwb_wPath)
                         DisplayText("AX Started!")
                     End If
                 Else
@@ -161,8 +161,8 @@ Public Class Form3
     ' ControlBox property must be true, the HelpButton propert must be set to true
     ' MaximizeBox property and MinimizeBox property must be set to false.
     Private Sub Form3_HelpButtonClicked(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
-        Dim newmsgbox As New AboutBox1
-        newmsgbox.ShowDialog()
+        Dim aboutBox As New AboutBox1
+        aboutBox.ShowDialog()
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         '' README - for some odd reasons I cannot start a procees from Windows Service - not sure why 
