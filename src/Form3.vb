@@ -52,11 +52,7 @@ Public Class Form3
 
     Private Sub ButSwitch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSwitch.Click
         Dim AXwb_wPath, AXwbPath, PlatFullName As String
-        Dim AXFolder As String = Nothing
-        AXFolder = Nothing
-        PlatFullName = Nothing
-        AXwb_wPath = Nothing
-        AXwbPath = Nothing
+        Dim AXFolder As String
         RichTextBox1.Clear()
         Dim result As String
         Dim wb_wproc, wbproc As Process()
@@ -78,8 +74,8 @@ Public Class Form3
                     DisplayText("the Platform Daemon installed and started successfully! Starting corresponding AX version...")
                     GetPathOfService("Niagara")
                     ' Set array of AX Exe
-                    wb_wproc = Process.GetProcessesByName(("wb_w"))
-                    wbproc = Process.GetProcessesByName(("wb"))
+                    wb_wproc = Process.GetProcessesByName("wb_w")
+                    wbproc = Process.GetProcessesByName("wb")
                     ' Close any AX
                     For Each procwb_w In wb_wproc
                         procwb_w.CloseMainWindow()
@@ -166,13 +162,10 @@ Public Class Form3
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         '' README - for some odd reasons I cannot start a procees from Windows Service - not sure why 
-        Dim target As String = Nothing
-        target = GetNiagaraServiceImagePath("Niagara")
-        Dim wb_wtarget As String
+        Dim target As String = GetNiagaraServiceImagePath("Niagara")
         ' The match is case-sensitive: a path ending in \bin\niagarad.exe becomes \bin\wb_w.exe,
         ' and any other casing is passed on unchanged.
-        wb_wtarget = target.Replace("niagarad.exe", "wb_w.exe")
-        Process.Start(wb_wtarget)
+        Process.Start(target.Replace("niagarad.exe", "wb_w.exe"))
     End Sub
     ' Prompt the user for the path where a version of the 
     ' frontend can be found 
@@ -220,10 +213,9 @@ Public Class Form3
         Using pro As Process = Process.Start(info)
 
             'Reads the standard output of the process.
-            Dim reader As StreamReader = pro.StandardOutput
             ' ReadToEnd blocks until plat closes its output, so the form stays unresponsive while
             ' installdaemon runs.
-            output = reader.ReadToEnd()
+            output = pro.StandardOutput.ReadToEnd()
 
         End Using
         Return output
@@ -242,10 +234,8 @@ Public Class Form3
     Private Sub PropertyGrid1_PropertyValueChanged(ByVal s As Object, ByVal e As System.Windows.Forms.PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged
 
         Dim PropertyName As String = e.ChangedItem.PropertyDescriptor.Name
-        Dim PathExist As Boolean = False
-        Dim PathAXExist As Boolean = False
-        PathAXExist = CheckAXExist(e.ChangedItem.Value)
-        PathExist = CheckForDuplicate(e.ChangedItem.Value, PropertyName)
+        Dim PathAXExist As Boolean = CheckAXExist(e.ChangedItem.Value)
+        Dim PathExist As Boolean = CheckForDuplicate(e.ChangedItem.Value, PropertyName)
         ' A rejected value is cleared from its slot and settings are saved; either way the combo is
         ' then filled anew from the saved roots, so a replaced or re-entered root leaves no stale entries.
         If PathAXExist = False Or PathExist = True Then
